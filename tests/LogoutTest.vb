@@ -6,6 +6,7 @@ Public Class LogoutTest
         request.Headers.Add("Cookie", "UserName=ann; CompanyID=7")
         Dim response = client.Send(request)
         Assert.Equal(HttpStatusCode.Found, response.StatusCode)
+        Assert.Equal("/Login.aspx", response.Headers.Location.OriginalString)
         Dim expired = From cookie In response.Headers.GetValues("Set-Cookie")
                       Let parts = cookie.Split(";"c).Select(Function(p) p.Trim())
                       Where parts.Any(Function(p) p.StartsWith("expires=") AndAlso DateTimeOffset.Parse(p.Substring(8)) < DateTimeOffset.Now)
